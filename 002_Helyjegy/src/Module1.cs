@@ -71,7 +71,7 @@ internal sealed class Module1
     {
         // A ticket spans the whole line when it covers 8 units, as ticket 1 does from 0 to 8.
         IEnumerable<int> enumerable = from x in jegyek
-                                      where x.le - x.fel == 8
+                                      where x.le - x.fel == vonalhossz
                                       select x.sorszám;
         Console.Write("Az utat végigutazta= ");
         foreach (int item in enumerable)
@@ -87,7 +87,7 @@ internal sealed class Module1
     {
         // Each started 10 units costs 71: a trip of 8 gives Int(1.8) = 1, so 71; a trip of exactly
         // 10 gives 2. All five tickets here give 355.
-        double value = jegyek.Select((BuszJegy x) => Conversion.Int((double)(x.le - x.fel) / 10.0 + 1.0) * 71.0).Sum();
+        double value = jegyek.Select((BuszJegy x) => Conversion.Int((double)(x.le - x.fel) / 10.0 + 1.0) * ár).Sum();
         Console.WriteLine("A társaság bevétele (Ft)= " + Conversions.ToString(value));
         Console.WriteLine();
     }
@@ -109,7 +109,7 @@ internal sealed class Module1
     {
         // The end of the line (8) is left out of the drop-off points: here the highest other
         // drop-off is 4, the highest boarding point is 6, so the last stop is 6.
-        int num = jegyek.Where((BuszJegy x) => x.le != 8).Select((BuszJegy x) => x.le).Max();
+        int num = jegyek.Where((BuszJegy x) => x.le != vonalhossz).Select((BuszJegy x) => x.le).Max();
         int num2 = jegyek.Select((BuszJegy x) => x.fel).Max();
         int max = Math.Max(num, num2);
         // At stop 6 nobody gets off and one passenger (ticket 5) gets on.
