@@ -70,13 +70,13 @@ internal sealed class Module1
     public static void Végigutazta()
     {
         // A ticket spans the whole line when it covers 8 units, as ticket 1 does from 0 to 8.
-        IEnumerable<int> enumerable = from x in jegyek
-                                      where x.le - x.fel == vonalhossz
-                                      select x.sorszám;
+        IEnumerable<int> végigutazók = from x in jegyek
+                                       where x.le - x.fel == vonalhossz
+                                       select x.sorszám;
         Console.Write("Az utat végigutazta= ");
-        foreach (int item in enumerable)
+        foreach (int sorszám in végigutazók)
         {
-            Console.Write(Conversions.ToString(item) + " ");
+            Console.Write(Conversions.ToString(sorszám) + " ");
         }
 
         Console.WriteLine();
@@ -87,21 +87,21 @@ internal sealed class Module1
     {
         // Each started 10 units costs 71: a trip of 8 gives Int(1.8) = 1, so 71; a trip of exactly
         // 10 gives 2. All five tickets here give 355.
-        double value = jegyek.Select((BuszJegy x) => Conversion.Int((double)(x.le - x.fel) / 10.0 + 1.0) * ár).Sum();
-        Console.WriteLine("A társaság bevétele (Ft)= " + Conversions.ToString(value));
+        double bevétel = jegyek.Select(x => Conversion.Int((x.le - x.fel) / 10.0 + 1.0) * ár).Sum();
+        Console.WriteLine("A társaság bevétele (Ft)= " + Conversions.ToString(bevétel));
         Console.WriteLine();
     }
 
     public static void MegállókSzáma()
     {
-        IEnumerable<int> enumerable = from x in jegyek
-                                      select x.fel;
-        IEnumerable<int> enumerable2 = from x in jegyek
+        IEnumerable<int> felszállások = from x in jegyek
+                                        select x.fel;
+        IEnumerable<int> leszállások = from x in jegyek
                                        select x.le;
         // Union removes duplicates: {0,8,2,4,6} gives 5 points, minus the start and the end gives
         // 3 stops.
-        int num = enumerable.Union(enumerable2).Count() - 2;
-        Console.WriteLine("A megállóhelyek száma= " + Conversions.ToString(num));
+        int megállók = felszállások.Union(leszállások).Count() - 2;
+        Console.WriteLine("A megállóhelyek száma= " + Conversions.ToString(megállók));
         Console.WriteLine();
     }
 
@@ -109,14 +109,14 @@ internal sealed class Module1
     {
         // The end of the line (8) is left out of the drop-off points: here the highest other
         // drop-off is 4, the highest boarding point is 6, so the last stop is 6.
-        int num = jegyek.Where((BuszJegy x) => x.le != vonalhossz).Select((BuszJegy x) => x.le).Max();
-        int num2 = jegyek.Select((BuszJegy x) => x.fel).Max();
-        int max = Math.Max(num, num2);
+        int utolsóLeszállás = jegyek.Where(x => x.le != vonalhossz).Select(x => x.le).Max();
+        int utolsóFelszállás = jegyek.Select(x => x.fel).Max();
+        int utolsóMegálló = Math.Max(utolsóLeszállás, utolsóFelszállás);
         // At stop 6 nobody gets off and one passenger (ticket 5) gets on.
-        int value = jegyek.Where((BuszJegy x) => x.le == max).Count();
-        Console.WriteLine("Az utolsó megállóban leszállt (fő)= " + Conversions.ToString(value));
-        int value2 = jegyek.Where((BuszJegy x) => x.fel == max).Count();
-        Console.WriteLine("Az utolsó megállóban felszállt (fő)= " + Conversions.ToString(value2));
+        int leszálltak = jegyek.Where(x => x.le == utolsóMegálló).Count();
+        Console.WriteLine("Az utolsó megállóban leszállt (fő)= " + Conversions.ToString(leszálltak));
+        int felszálltak = jegyek.Where(x => x.fel == utolsóMegálló).Count();
+        Console.WriteLine("Az utolsó megállóban felszállt (fő)= " + Conversions.ToString(felszálltak));
     }
 
     public struct BuszJegy
