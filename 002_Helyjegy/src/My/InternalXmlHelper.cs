@@ -123,10 +123,8 @@ internal sealed partial class InternalXmlHelper
                     XNamespace xnamespace = xattribute.Annotation<XNamespace>();
                     if (xnamespace != null)
                     {
-                        // An empty ns array gives num = -1, so the inner loop does not run and
-                        // nothing is removed.
-                        int num = checked(unchecked(ns.Length) - 1);
-                        for (int index = 0; index <= num; ++index)
+                        // An empty ns array makes the inner loop not run, so nothing is removed.
+                        for (int index = 0; index < ns.Length; ++index)
                         {
                             // XNamespace instances are atomized, so equal names compare equal
                             // here.
